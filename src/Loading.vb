@@ -1,0 +1,3 @@
+Public Class Loading
+
+End Class

@@ -1,0 +1,3 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+End Class
