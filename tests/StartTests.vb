@@ -1,0 +1,57 @@
+Imports System.IO
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+<Collection("ui")>
+Public Class StartTests
+    ''' <summary>Starts the program as its users do and closes frmMain once it has opened.</summary>
+    Private Shared Function Start(dialogs As Dialogs) As frmMain
+        Dim opened As frmMain = Nothing
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   timer.Stop()
+                                   opened = Application.OpenForms.OfType(Of frmMain).FirstOrDefault()
+                                   If opened IsNot Nothing Then opened.Close()
+                               End Sub
+        timer.Start()
+        frmMain.Main()
+        Return opened
+    End Function
+
+    <Fact>
+    Public Sub Start_opens_the_window_with_its_dates_and_the_lists_from_the_database()
+        Ui.Run(Sub()
+                   Using dialogs As New Dialogs
+                       Dim form = Start(dialogs)
+                       Assert.Empty(dialogs.Messages)
+                       Assert.Equal("[Desktop QC Output Version 1.0 lastupdate 11-12-2015 ] - Total record : ", form.Text)
+                       Assert.Equal(Date.Today.AddDays(-1), form.dtFromDate.Value.Date)
+                       Assert.Equal(Date.Today, form.dtTodate.Value.Date)
+                       Assert.Equal("PD DATE", form.cboSearchBy.Text)
+                       Assert.Equal("ALL", form.cboShift.Text)
+                       Assert.Equal(TestData.Execute("SELECT facodename FROM mfacode WHERE statusflag = @p0 ORDER BY 1", "1"), Items(form.cboFactory))
+                       Assert.Equal({"ALL", "POLISH 2", "WASH", "FCL", "QA", "SHIPPING", "KQC"}, Items(form.cboOperation))
+                       For Each list In {form.cboGroupItem, form.cboShipping, form.cboChecksheet}
+                           Assert.Equal("ALL", Items(list)(0))
+                           Assert.True(Items(list).Count > 1, list.Name)
+                       Next
+                   End Using
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Start_without_the_database_says_so_and_ends()
+        Dim kept = File.ReadAllText(TestData.Config)
+        Try
+            File.WriteAllText(TestData.Config, kept.Replace("localhost:5432", "localhost:1"))
+            Ui.Run(Sub()
+                       Using dialogs As New Dialogs
+                           Assert.Null(Start(dialogs))
+                           Assert.Equal("Cannot connect to Oracle Database!", dialogs.Messages.Last())
+                       End Using
+                   End Sub)
+        Finally
+            File.WriteAllText(TestData.Config, kept)
+        End Try
+    End Sub
+End Class

@@ -1,0 +1,85 @@
+Imports System.Reflection
+Imports System.Runtime.ExceptionServices
+Imports System.Threading
+
+''' <summary>Runs a test's steps on a thread of their own, whose message queue nothing else shares.</summary>
+Friend Module Ui
+    Public Sub Run(steps As Action)
+        Dim failure As ExceptionDispatchInfo = Nothing
+        Dim thread As New Thread(Sub()
+                                     Try
+                                         steps()
+                                     Catch ex As Exception
+                                         failure = ExceptionDispatchInfo.Capture(ex)
+                                     End Try
+                                 End Sub)
+        thread.SetApartmentState(ApartmentState.STA)
+        thread.Start()
+        thread.Join()
+        If failure IsNot Nothing Then failure.Throw()
+    End Sub
+
+    ''' <summary>Opens frmMain as Main does, on the test factory.</summary>
+    Public Function Open() As frmMain
+        Dim form As New frmMain
+        form.Show()
+        form.cboFactory.SelectedValue = TestData.Factory
+        Application.DoEvents()
+        Return form
+    End Function
+
+    Public Function Items(list As ListControl) As List(Of String)
+        Dim names As New List(Of String)
+        For Each row As DataRowView In CType(list.DataSource, DataTable).DefaultView
+            names.Add(row("NAME").ToString())
+        Next
+        Return names
+    End Function
+End Module
+
+''' <summary>Answers the modal windows that open on this thread while it lives, as a user would.</summary>
+Friend Class Dialogs
+    Implements IDisposable
+
+    Private Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+    Private ReadOnly handled As New HashSet(Of Form)
+    Private WithEvents timer As New Windows.Forms.Timer With {.Interval = 50}
+    ''' <summary>The text of each message box, in the order they opened.</summary>
+    Public ReadOnly Messages As New List(Of String)
+    Public Answer As DialogResult = DialogResult.OK
+    ''' <summary>The name a save dialog is given; without one it is cancelled.</summary>
+    Public SaveAs As String
+    Public Preview As Action(Of PrintPreviewDialog)
+
+    Public Sub New()
+        timer.Start()
+    End Sub
+
+    Private Sub Tick() Handles timer.Tick
+        For Each form In Application.OpenForms.Cast(Of Form).ToList()
+            If Not form.Visible OrElse Not handled.Add(form) Then Continue For
+            Select Case form.GetType().Name
+                Case "MessageBoxForm"
+                    Messages.Add(CStr(form.GetType().GetField("msgbox_text", Hidden).GetValue(form)))
+                    form.DialogResult = Answer
+                Case "DialogForm"
+                    Dim dialog = form.GetType().GetField("owner", Hidden).GetValue(form)
+                    If SaveAs Is Nothing Then
+                        form.DialogResult = DialogResult.Cancel
+                    Else
+                        CType(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(dialog), ComboBox).Text = SaveAs
+                        CType(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(dialog), Button).PerformClick()
+                    End If
+                Case "PrintPreviewDialog"
+                    Preview(CType(form, PrintPreviewDialog))
+                    form.Close()
+                Case Else
+                    handled.Remove(form)
+            End Select
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        timer.Dispose()
+    End Sub
+End Class
