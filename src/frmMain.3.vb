@@ -14,7 +14,7 @@ Partial Public Class frmMain
             sql = " select distinct upper(replace(stdparamname,'  ',' '))  AS NAME, stdparamnickname AS nickname From gdis.dpd_qc_info_cal_cpk_new  "
 
             ' BETWEEN includes both ends, so the whole To day is covered.
-            If cboSearchBy.SelectedValue = "PD DATE" Then
+            If cboSearchBy.Text = "PD DATE" Then
                 sql += " where pddate between " & dtFromDate.Value.ToString("yyyyMMdd") & " and " & dtTodate.Value.ToString("yyyyMMdd")
             Else
                 sql += " where qcdate between " & dtFromDate.Value.ToString("yyyyMMdd") & " and " & dtTodate.Value.ToString("yyyyMMdd")
@@ -40,7 +40,7 @@ Partial Public Class frmMain
                 ' Matches by checksheet name, so the displayed text is used rather than the value.
                 sql += " and qcchecksheetname='" + Replace(cboChecksheet.Text, "'", "''") + "' "
             End If
-            sql += " ORDER BY qcchecksheetname "
+            sql += " ORDER BY NAME "
 
             ds = objDAL.fcnExecQuery(sql, "tbl")
             With cklParameter

@@ -332,7 +332,12 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub cboFactory_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboFactory.SelectedIndexChanged
-
+        If (bload = True) Then
+            prcLoadGroupItem("2", "30")
+            prcLoadShipping(cboGroupItem.SelectedValue)
+            prcLoadChecksheet(cboFactory.SelectedValue, cboGroupItem.SelectedValue, cboShipping.SelectedValue, cboOperation.SelectedValue)
+            prcLoadMachine(cboFactory.SelectedValue, cboOperation.SelectedValue)
+        End If
     End Sub
 
 
@@ -363,7 +368,7 @@ Partial Public Class frmMain
 
 
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
-
+        ultGridData.PrintPreview()
     End Sub
 
     Private Sub ck_2p_fcl_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ck_2p_fcl.CheckedChanged

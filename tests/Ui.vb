@@ -28,6 +28,25 @@ Friend Module Ui
         Return form
     End Function
 
+    Public Sub Choose(list As ComboBox, value As String)
+        list.SelectedValue = value
+        Application.DoEvents()
+        Assert.Equal(value, list.SelectedValue)
+    End Sub
+
+    ''' <summary>Presses QC Display and gives the slips of the records it shows.</summary>
+    Public Function Slips(form As frmMain) As List(Of String)
+        form.btnQC.PerformClick()
+        Dim rows = CType(form.ultGridData.DataSource, DataTable).Rows.Cast(Of DataRow)
+        Return rows.Select(Function(r) r("SLIPNO").ToString()).Distinct().OrderBy(Function(s) s).ToList()
+    End Function
+
+    ''' <summary>The grid's columns that are not hidden.</summary>
+    Public Function Shown(grid As Infragistics.Win.UltraWinGrid.UltraGrid) As List(Of String)
+        Dim names = CType(grid.DataSource, DataTable).Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName)
+        Return names.Where(Function(n) Not grid.DisplayLayout.Bands(0).Columns(n).Hidden).ToList()
+    End Function
+
     Public Function Items(list As ListControl) As List(Of String)
         Dim names As New List(Of String)
         For Each row As DataRowView In CType(list.DataSource, DataTable).DefaultView
