@@ -79,10 +79,11 @@ Namespace Infragistics.Win.UltraWinEditors
             Dim top = 0
             For i = 0 To Items.Count - 1
                 Dim position = i
-                Dim button As New RadioButton With {.Text = Items(i).DisplayText, .Top = top, .AutoSize = True, .Checked = (i = index)}
+                Dim button As New RadioButton With {.Text = Items(i).DisplayText, .UseMnemonic = False, .Checked = (i = index),
+                    .Bounds = New Rectangle(0, top, Width, Font.Height + 2)}
                 AddHandler button.CheckedChanged, Sub() If button.Checked Then index = position
                 Controls.Add(button)
-                top += button.PreferredSize.Height + ItemSpacingVertical
+                top += button.Height + ItemSpacingVertical
             Next
         End Sub
     End Class

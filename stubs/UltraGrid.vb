@@ -95,13 +95,7 @@ Namespace Infragistics.Win.UltraWinGrid
 
         ''' <summary>The visible columns in the order they are shown: what export and print write.</summary>
         Friend Function VisibleColumns() As List(Of DataGridViewColumn)
-            Dim columns As New List(Of DataGridViewColumn)
-            Dim column = View.Columns.GetFirstColumn(DataGridViewElementStates.Visible)
-            While column IsNot Nothing
-                columns.Add(column)
-                column = View.Columns.GetNextColumn(column, DataGridViewElementStates.Visible, DataGridViewElementStates.None)
-            End While
-            Return columns
+            Return View.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).ToList()
         End Function
 
         ''' <summary>Shows the visible columns and rows in a print preview, from which they can be printed.</summary>

@@ -14,12 +14,16 @@ Public Class TestData
     Public Shared ReadOnly Today As Integer = CInt(Date.Today.ToString("yyyyMMdd"))
     Public Shared ReadOnly Yesterday As Integer = CInt(Date.Today.AddDays(-1).ToString("yyyyMMdd"))
 
-    ''' <summary>clsDAL reads AppConfig.XML beside the program that runs it: here the test host.</summary>
+    ''' <summary>The program finds AppConfig.XML and Sample.xls beside the program that runs it: here the test host.</summary>
     Public Shared ReadOnly Config As String = Path.Combine(Application.StartupPath, "AppConfig.XML")
-    Private ReadOnly placedConfig As Boolean = Not File.Exists(Config)
+    Private ReadOnly placed As New List(Of String)
 
     Public Sub New()
-        If placedConfig Then File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "AppConfig.XML"), Config)
+        For Each name In {"AppConfig.XML", "Sample.xls"}
+            If File.Exists(Path.Combine(Application.StartupPath, name)) Then Continue For
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, name), Path.Combine(Application.StartupPath, name))
+            placed.Add(Path.Combine(Application.StartupPath, name))
+        Next
         RemoveRows()
         Execute("INSERT INTO mfacode VALUES (@p0, @p1, @p2)", Factory, "ZZ TEST FACTORY", "1")
         Execute("INSERT INTO mmachine VALUES (@p0, @p1, @p2, @p3, @p4)", "T-M1", "T-PD-1", Factory, "600", "1")
@@ -75,7 +79,7 @@ Public Class TestData
 
     Public Sub Dispose() Implements IDisposable.Dispose
         RemoveRows()
-        If placedConfig Then File.Delete(Config)
+        placed.ForEach(AddressOf File.Delete)
     End Sub
 
     Private Shared Sub RemoveRows()

@@ -19,11 +19,11 @@ Friend Module Ui
         If failure IsNot Nothing Then failure.Throw()
     End Sub
 
-    ''' <summary>Opens frmMain as Main does, on the test factory.</summary>
-    Public Function Open() As frmMain
+    ''' <summary>Opens frmMain as Main does, on the test factory unless told another.</summary>
+    Public Function Open(Optional factory As String = TestData.Factory) As frmMain
         Dim form As New frmMain
         form.Show()
-        form.cboFactory.SelectedValue = TestData.Factory
+        form.cboFactory.SelectedValue = factory
         Application.DoEvents()
         Return form
     End Function
@@ -66,8 +66,8 @@ Friend Class Dialogs
     ''' <summary>The text of each message box, in the order they opened.</summary>
     Public ReadOnly Messages As New List(Of String)
     Public Answer As DialogResult = DialogResult.OK
-    ''' <summary>The name a save dialog is given; without one it is cancelled.</summary>
-    Public SaveAs As String
+    ''' <summary>The name a file dialog is given; without one it is cancelled.</summary>
+    Public FileName As String
     Public Preview As Action(Of PrintPreviewDialog)
 
     Public Sub New()
@@ -83,10 +83,10 @@ Friend Class Dialogs
                     form.DialogResult = Answer
                 Case "DialogForm"
                     Dim dialog = form.GetType().GetField("owner", Hidden).GetValue(form)
-                    If SaveAs Is Nothing Then
+                    If FileName Is Nothing Then
                         form.DialogResult = DialogResult.Cancel
                     Else
-                        CType(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(dialog), ComboBox).Text = SaveAs
+                        CType(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(dialog), ComboBox).Text = FileName
                         CType(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(dialog), Button).PerformClick()
                     End If
                 Case "PrintPreviewDialog"
