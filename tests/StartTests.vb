@@ -43,15 +43,25 @@ Public Class StartTests
     Public Sub Start_without_the_database_says_so_and_ends()
         Dim kept = File.ReadAllText(TestData.Config)
         Try
-            File.WriteAllText(TestData.Config, kept.Replace("localhost:5432", "localhost:1"))
-            Ui.Run(Sub()
-                       Using dialogs As New Dialogs
-                           Assert.Null(Start(dialogs))
-                           Assert.Equal("Cannot connect to Oracle Database!", dialogs.Messages.Last())
-                       End Using
-                   End Sub)
+            ' First a database that does not answer, then no AppConfig.XML at all.
+            For Each config In {kept.Replace("localhost:5432", "localhost:1"), Nothing}
+                If config Is Nothing Then File.Delete(TestData.Config) Else File.WriteAllText(TestData.Config, config)
+                Ui.Run(Sub()
+                           Using dialogs As New Dialogs
+                               Assert.Null(Start(dialogs))
+                               Assert.Equal("Cannot connect to Oracle Database!", dialogs.Messages.Last())
+                           End Using
+                       End Sub)
+            Next
         Finally
             File.WriteAllText(TestData.Config, kept)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub Dates_become_numbers_with_day_and_month_of_two_digits()
+        Using picker As New DateTimePicker With {.Value = New Date(2024, 3, 5)}
+            Assert.Equal("20240305", New clsDAL().DateToString(picker))
+        End Using
     End Sub
 End Class
