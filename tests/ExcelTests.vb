@@ -109,10 +109,9 @@ Public Class ExcelTests
 
     <Fact>
     Public Sub Print_previews_the_grid_on_as_many_pages_as_its_rows_need()
-        TestData.Execute("INSERT INTO gdis.dpd_qc_info_new (facode, operationoid, groupitemoid, groupitemname, spitemoid, qcchecksheetname, slipno, diskno, " &
-                         "stdparamname, qcstdparamname, stdparamnickname, displaytype, paramvalue, pddate, qcdate) " &
-                         "SELECT @p0, @p1, @p2, @p3, @p4, @p5, 'T-MANY' || n, 1, @p6, @p6, @p6, @p7, n::text, @p8, @p8 FROM generate_series(1, 150) n",
-                         TestData.Factory, "500", "T-G3", "ABCDEFGH", "T-G3-S", "T CHECK 500", "WASH TIME", "NUMERICTEXTBOX", TestData.Today)
+        For n = 1 To 150
+            TestData.Qc("500", "T-G3", "ABCDEFGH", "T CHECK 500", "T-MANY" & n, 1, 0, "WASH TIME", "WASH TIME", "NUMERICTEXTBOX", n.ToString(), Nothing, "OK", TestData.Today, "DAY", "T-PD-1", "T-QC-1")
+        Next
         Try
             Ui.Run(Sub()
                        Using dialogs As New Dialogs, form = Open()

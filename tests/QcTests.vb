@@ -89,10 +89,9 @@ Public Class QcTests
 
     <Fact>
     Public Sub Export_is_disabled_while_a_row_has_over_255_cells()
-        TestData.Execute("INSERT INTO gdis.dpd_qc_info_new (facode, operationoid, groupitemoid, groupitemname, spitemoid, qcchecksheetname, slipno, diskno, " &
-                         "stdparamname, qcstdparamname, stdparamnickname, displaytype, paramvalue, pddate, qcdate) " &
-                         "SELECT @p0, @p1, @p2, @p3, @p4, @p5, @p6, 1, 'P' || n, 'P' || n, 'P' || n, @p7, n::text, @p8, @p8 FROM generate_series(1, 130) n",
-                         TestData.Factory, "500", "T-G3", "ABCDEFGH", "T-G3-S", "T CHECK 500", "T-SLIP6", "NUMERICTEXTBOX", TestData.Today)
+        For n = 1 To 130
+            TestData.Qc("500", "T-G3", "ABCDEFGH", "T CHECK 500", "T-SLIP6", 1, 0, "P" & n, "P" & n, "NUMERICTEXTBOX", n.ToString(), Nothing, "OK", TestData.Today, "DAY", "T-PD-1", "T-QC-1")
+        Next
         Try
             Ui.Run(Sub()
                        Using dialogs As New Dialogs, form = Open()

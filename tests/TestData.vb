@@ -48,7 +48,7 @@ Public Class TestData
         Execute("DELETE FROM gdis.dpd_qc_info_new WHERE facode = @p0 AND operationoid = @p1", Factory, "1000")
     End Sub
 
-    Private Shared Sub Qc(operation As String, group As String, groupName As String, checksheet As String, slip As String, disk As Integer, spindle As Integer,
+    Public Shared Sub Qc(operation As String, group As String, groupName As String, checksheet As String, slip As String, disk As Integer, spindle As Integer,
                           parameter As String, nickname As String, type As String, value As String, correlation As String, judgment As String,
                           day As Integer, shift As String, pdMachine As String, qcMachine As String)
         Execute("INSERT INTO gdis.dpd_qc_info_new (facode, operationoid, operationname, groupitemoid, groupitemname, spitemoid, spitemname, pditemname, " &
