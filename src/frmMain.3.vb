@@ -135,25 +135,24 @@ Partial Public Class frmMain
     End Sub
     Private Function GetListSlipFromSlipFile(ByVal FilePath As String) As String
 
+        Dim _ConnectionFile As OleDbConnection
         Try
             Dim _conn As String = ""
-            Dim _ConnectionFile As OleDbConnection
             Dim _adaGetData As OleDbDataAdapter
             Dim _dsGetData As DataSet
             Dim _FileExtend As String
-            ' Only the text after the first dot is checked, case-sensitively: "a.b.xlsx" gives "b"
-            ' and "x.XLSX" gives "XLSX", both taking the Excel 8.0 branch; a name without a dot
-            ' throws.
+            ' The text after the last dot decides, in any case: "a.b.xlsx" and "x.XLSX" take the
+            ' Excel 12.0 branch; a name without a dot takes the Excel 8.0 branch.
             Dim _FileName() As String = Path.GetFileName(FilePath).Split("."c)
 
-            If _FileName(1).Trim = "xlsx" Then
+            If _FileName(_FileName.Length - 1).Trim.ToLower = "xlsx" Then
                 _FileExtend = "Excel 12.0 Xml;HDR=Yes"
             Else
                 _FileExtend = "Excel 8.0;HDR=Yes"
             End If
 
             ' HDR=Yes treats the first row as headers, so it is never read as a slip number.
-            _conn = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & txtFile.Text & ";Extended Properties=""" & _FileExtend & """;"
+            _conn = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & FilePath & ";Extended Properties=""" & _FileExtend & """;"
             _ConnectionFile = New OleDbConnection(_conn)
             If _ConnectionFile.State = ConnectionState.Open Then
                 _ConnectionFile.Close()
@@ -185,6 +184,8 @@ Partial Public Class frmMain
         Catch ex As Exception
             ' Errors go to the caller instead of being shown here.
             Throw ex
+        Finally
+            If _ConnectionFile IsNot Nothing Then _ConnectionFile.Close()
         End Try
     End Function
 

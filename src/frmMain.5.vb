@@ -13,7 +13,7 @@ Partial Public Class frmMain
 
         Try
             Dim WhereClause As String = "WHERE "
-            If (txtFile.Text.Trim.Length = 0 And txtSlipNo.Text.Trim.Length = 0) Then
+            If Not ((txtSlipNo.Text.Trim.Length > 0 And txtSlipNo.Enabled = True) Or (txtFile.Text.Trim.Length > 0 And chkFromFile.Checked = True)) Then
                 If cboSearchBy.Text = "QC DATE" Then
                     WhereClause += " A.QCDATE BETWEEN " & objDAL.DateToString(dtFromDate).ToString & " AND " & objDAL.DateToString(dtTodate).ToString
                     If cboShift.Text <> "ALL" Then

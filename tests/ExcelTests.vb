@@ -54,6 +54,7 @@ Public Class ExcelTests
     Public Sub Slip_numbers_come_from_the_workbook_that_Browse_picks()
         Dim xlsx = Workbook("slips.xlsx", "t-slip1", "t-slip2", "", "T-SLIP9")
         Dim xls = Workbook("slips.xls", "SLIP", "T-SLIP1")
+        Dim noDot = Workbook("slips", "SLIP", "T-SLIP2")
         Ui.Run(Sub()
                    Using dialogs As New Dialogs, form = Open()
                        Choose(form.cboOperation, "600")
@@ -64,9 +65,16 @@ Public Class ExcelTests
                        Assert.Equal({"T-SLIP2"}, Slips(form))
                        form.txtFile.Text = xls
                        Assert.Equal({"T-SLIP1"}, Slips(form))
+                       form.txtFile.Text = noDot
+                       Assert.Equal({"T-SLIP2"}, Slips(form))
+                       ' A file left in its box with "From Excel file" unticked, or typed slips with it ticked: the dates.
                        form.chkFromFile.Checked = False
+                       Assert.Equal({"T-SLIP1", "T-SLIP2"}, Slips(form))
                        form.txtSlipNo.Text = "T-SLIP2"
                        Assert.Equal({"T-SLIP2"}, Slips(form))
+                       form.txtFile.Text = ""
+                       form.chkFromFile.Checked = True
+                       Assert.Equal({"T-SLIP1", "T-SLIP2"}, Slips(form))
                        Assert.Empty(dialogs.Messages)
                    End Using
                End Sub)
