@@ -342,9 +342,9 @@ Partial Public Class frmMain
             Cursor.Current = Cursors.WaitCursor
             If rdbPDMachine.Checked Then
                 strSQL = "SELECT A.OID, A.MACHINENO AS NAME FROM MMACHINE@hoyav3 A WHERE STATUSFLAG='1' AND A.FACODE='" & fcnSqlText(strFactoryCode) & "' "
-                ' PD machines are filtered by factory and, unless the operation is "0", by
+                ' PD machines are filtered by factory and, unless the operation is "ALL" or "0", by
                 ' operation. QC machines below are filtered by factory only.
-                If Not strOperationCode = "0" Then
+                If strOperationCode <> "ALL" And strOperationCode <> "0" Then
                     strSQL &= " AND A.OPERATIONOID='" & fcnSqlText(strOperationCode) & "' "
                 End If
                 strSQL &= " ORDER BY NAME"

@@ -31,6 +31,8 @@ Public Class StartTests
                        Assert.Equal("ALL", form.cboShift.Text)
                        Assert.Equal(TestData.Execute("SELECT facodename FROM mfacode WHERE statusflag = @p0 ORDER BY 1", "1"), Items(form.cboFactory))
                        Assert.Equal({"ALL", "POLISH 2", "WASH", "FCL", "QA", "SHIPPING", "KQC"}, Items(form.cboOperation))
+                       ' Operation ALL: the PD machines of every operation.
+                       Assert.Equal({"PD-01", "PD-02"}, Items(form.cklMachine))
                        For Each list In {form.cboGroupItem, form.cboShipping, form.cboChecksheet}
                            Assert.Equal("ALL", Items(list)(0))
                            Assert.True(Items(list).Count > 1, list.Name)
