@@ -281,7 +281,9 @@ Partial Public Class frmMain
                 strSQL += " where qcdate between " & dtFromDate.Value.ToString("yyyyMMdd") & " and " & dtTodate.Value.ToString("yyyyMMdd")
             End If
             strSQL += " and facode='" & fcnSqlText(cboFactory.SelectedValue) & "' "
-            If cboOperation.SelectedValue <> "ALL" Then
+            If cboOperation.SelectedValue = "1500" Or cboOperation.SelectedValue = "1501" Then
+                strSQL += " and operationoid='1000' "
+            ElseIf cboOperation.SelectedValue <> "ALL" Then
                 strSQL += " and operationoid='" & fcnSqlText(cboOperation.SelectedValue) & "' "
             End If
             If cboGroupItem.SelectedValue <> "ALL" Then

@@ -25,7 +25,9 @@ Partial Public Class frmMain
             ' factory is always filtered; the other combos add a filter only when not "ALL".
             sql += " and facode='" + Replace(CStr(cboFactory.SelectedValue), "'", "''") + "' "
 
-            If cboOperation.SelectedValue <> "ALL" Then
+            If cboOperation.SelectedValue = "1500" Or cboOperation.SelectedValue = "1501" Then
+                sql += " and operationoid='1000' "
+            ElseIf cboOperation.SelectedValue <> "ALL" Then
                 sql += " and operationoid='" + Replace(CStr(cboOperation.SelectedValue), "'", "''") + "' "
             End If
 

@@ -90,6 +90,10 @@ Public Class ListTests
                        ' Unticked, the plain list of the PD dates comes back, SP GLOSS checked by QC after them too.
                        form.ck_param_QA.Checked = False
                        Assert.Equal({"CSCL THICK", "SP GLOSS"}, Items(form.cklParameter))
+                       ' Leaving 1000 for shipping unticks it; shipping's records are operation 1000's.
+                       form.ck_param_QA.Checked = True
+                       Choose(form.cboOperation, "1500")
+                       Assert.Equal({"CSCL THICK", "SP GLOSS"}, Items(form.cklParameter))
                        Assert.Empty(dialogs.Messages)
                    End Using
                End Sub)
