@@ -3,7 +3,7 @@ Imports NPOI.HSSF.UserModel
 Imports NPOI.SS.UserModel
 Imports NPOI.XSSF.UserModel
 
-''' <summary>Jobs 10 to 13: slip numbers from a workbook, the sample, export and print.</summary>
+''' <summary>Slip numbers from a workbook, the sample, export and print.</summary>
 <Collection("ui")>
 Public Class ExcelTests
     Private Shared ReadOnly Folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "qcv3-tests")).FullName

@@ -1,4 +1,4 @@
-''' <summary>Jobs 2 to 7: the filter lists follow each other and the options that shape them.</summary>
+''' <summary>The filter lists follow each other and the options that shape them.</summary>
 <Collection("ui")>
 Public Class ListTests
     <Fact>

@@ -1,4 +1,4 @@
-''' <summary>Jobs 8, 9 and 14: QC Display, QA Display and Exit.</summary>
+''' <summary>QC Display, QA Display and Exit.</summary>
 <Collection("ui")>
 Public Class QcTests
     <Fact>
