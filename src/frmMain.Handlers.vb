@@ -15,7 +15,7 @@ Partial Public Class frmMain
             Dim WhereClause As String = "WHERE "
             If Not ((txtSlipNo.Text.Trim.Length > 0 And txtSlipNo.Enabled = True) Or (txtFile.Text.Trim.Length > 0 And chkFromFile.Checked = True)) Then
                 If cboSearchBy.Text = "QC DATE" Then
-                    WhereClause += " A.QCDATE BETWEEN " & objDAL.DateToString(dtFromDate).ToString & " AND " & objDAL.DateToString(dtTodate).ToString
+                    WhereClause += " A.QCDATE BETWEEN " & objDAL.DateToString(dtFromDate) & " AND " & objDAL.DateToString(dtTodate)
                     If cboShift.Text <> "ALL" Then
                         WhereClause += " AND A.QCSHIFT ='" & UCase(cboShift.Text) & "'"
                     End If
@@ -77,7 +77,7 @@ Partial Public Class frmMain
                     Dim strParam = ""
                     For i = 0 To Me.cklParameter.CheckedItems.Count - 1
                         drvCheckedListItem = CType(Me.cklParameter.CheckedItems(i), DataRowView)
-                        If Not (i <= 0) Then
+                        If i > 0 Then
                             strParam = strParam & ","
                         End If
 

@@ -10,7 +10,7 @@ Imports Infragistics.Win.UltraWinGrid.ExcelExport
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    Public Property Get_version() As String
+    Public Property Version() As String
         Get
             Return m_version
         End Get
@@ -19,8 +19,8 @@ Partial Public Class frmMain
         End Set
     End Property
     Private Sub frmMain_Load ( sender As Object ,  e As EventArgs ) Handles MyBase.Load
-        Get_version = "11-12-2015"
-        Me.Text = String.Format("[Desktop QC Output Version 1.0 lastupdate " & Me.Get_version & " ] - Total record : {0}", "")
+        Version = "11-12-2015"
+        Me.Text = String.Format("[Desktop QC Output Version 1.0 lastupdate " & Me.Version & " ] - Total record : {0}", "")
         Cursor.Current = Cursors.WaitCursor
         dtTodate.Value = Today
         ' The default range is yesterday through today.

@@ -112,7 +112,7 @@ Partial Public Class frmMain
 			End If
 			If (cboGroupItem.SelectedValue <> "ALL") Then strGetSTD_cpk = strGetSTD_cpk & " and groupitemoid='" & Convert.ToString(cboGroupItem.SelectedValue).Replace("'", "''") & "' "
 			If (cboShipping.SelectedValue <> "ALL") Then strGetSTD_cpk = strGetSTD_cpk & " and spitemoid='" & Convert.ToString(cboShipping.SelectedValue).Replace("'", "''") & "' "
-			If (cboChecksheet.SelectedValue <> "ALL") Then strGetSTD_cpk = strGetSTD_cpk & " and qcchecksheetname='" & Convert.ToString(cboChecksheet.Text).Replace("'", "''") & "' "
+			If (cboChecksheet.SelectedValue <> "ALL") Then strGetSTD_cpk = strGetSTD_cpk & " and qcchecksheetname='" & cboChecksheet.Text.Replace("'", "''") & "' "
 			strGetSTD_cpk = strGetSTD_cpk & " ORDER BY qcchecksheetname, stdparamnickname "
 
 			dsCPK = objDAL.fcnExecQuery(strGetSTD_cpk, "tbl")
@@ -381,7 +381,7 @@ Partial Public Class frmMain
 			ultGridData.DataSource = ds1.Tables(0)
 
 			Dim strCriteria As String
-			Dim dtrNumDisplayValue(), dtrCoValue() As DataRow
+			Dim dtrCoNull(), dtrRawNull() As DataRow
 			' A parameter column is hidden when every row is null in it. With zero rows, 0 equals
 			' 0, so every parameter column listed in ArrayItemCheckSheet is hidden.
 			If (optDisplay.CheckedIndex = 2 Or optDisplay.CheckedIndex = 0) Then
@@ -394,24 +394,24 @@ Partial Public Class frmMain
 						strPa = UCase(ArrayItemCheckSheet.Item(i).Item("STDPARAMNICKNAME").ToString.Trim())
 						If optDisplay.CheckedIndex = 2 Then ' ** PARAMVALUE BY CORRELATIONVALUE
 							' Mode 2 creates only the " Co" column, so only that column is tested.
-							dtrNumDisplayValue = ds1.Tables(0).Select("[" & strPa & " Co] IS null")
+							dtrCoNull = ds1.Tables(0).Select("[" & strPa & " Co] IS null")
 						ElseIf optDisplay.CheckedIndex = 0 Then
-							dtrNumDisplayValue = ds1.Tables(0).Select("[" & strPa & " Co] IS null")
-							' dtrCoValue counts nulls in the plain column and hides the plain
-							' column. dtrNumDisplayValue does the same for the " Co" column.
-							dtrCoValue = ds1.Tables(0).Select("[" & strPa & "] IS null")
+							dtrCoNull = ds1.Tables(0).Select("[" & strPa & " Co] IS null")
+							' dtrRawNull counts nulls in the plain column and hides the plain
+							' column. dtrCoNull does the same for the " Co" column.
+							dtrRawNull = ds1.Tables(0).Select("[" & strPa & "] IS null")
 						Else
-							dtrCoValue = ds1.Tables(0).Select("[" & strPa & "] IS null")
+							dtrRawNull = ds1.Tables(0).Select("[" & strPa & "] IS null")
 						End If
 
-						If (dtrCoValue IsNot Nothing) Then
-							If (dtrCoValue.Length = Num_row_pumper) Then
+						If (dtrRawNull IsNot Nothing) Then
+							If (dtrRawNull.Length = Num_row_pumper) Then
 								ultGridData.DisplayLayout.Bands(0).Columns(strPa).Hidden = True
 							End If
 						End If
 
-						If (dtrNumDisplayValue IsNot Nothing) Then
-							If (dtrNumDisplayValue.Length = Num_row_pumper) Then
+						If (dtrCoNull IsNot Nothing) Then
+							If (dtrCoNull.Length = Num_row_pumper) Then
 								ultGridData.DisplayLayout.Bands(0).Columns(strPa & " Co").Hidden = True
 							End If
 						End If
@@ -423,7 +423,7 @@ Partial Public Class frmMain
 
 
 			ultGridData.DataBind()
-			Me.Text = "[Desktop QC Output " & Get_version() & " - Total record (QC Query) :" & ds1.Tables(0).Rows.Count.ToString() & " Total column: " & ds1.Tables(0).Columns.Count.ToString()
+			Me.Text = "[Desktop QC Output " & Version & " - Total record (QC Query) :" & ds1.Tables(0).Rows.Count.ToString() & " Total column: " & ds1.Tables(0).Columns.Count.ToString()
 
 			If ultGridData.Rows.Count > 0 Then
                 ' Export is enabled only while the first row has at most 255 cells. When there are
